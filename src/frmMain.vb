@@ -154,7 +154,6 @@ Public Class FrmMain
         Label1.Text = e.Node.Text       '赋值头标题
         fr.AutoScroll = True
         fr.AutoSize = True
-        fr.AutoSizeMode = AutoSizeMode.GrowAndShrink
         fr.MdiParent = Me               '指定子窗体的父窗体为当前窗体
         fr.ControlBox = False
         fr.WindowState = FormWindowState.Maximized
