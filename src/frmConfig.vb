@@ -69,8 +69,10 @@ Public Class frmConfig
         ShowConfig()
     End Sub
 
-    '读写标志为真时显示 IndataConfig，为假时把界面的值存入 IndataConfig
+    '程序把 fr 先关后开: 读写标志为真时显示 IndataConfig，为假时把界面的值存入 IndataConfig。
+    'Mono 打开模式对话框时先禁用主窗体再禁用本窗体，这种变化不处理。
     Private Sub frmConfig_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.EnabledChanged
+        If Enabled Or Not FrmMain.Enabled Then Exit Sub
         If ReadWriteFlag Then
             ShowConfig()
         Else
