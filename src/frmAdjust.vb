@@ -14,6 +14,7 @@ Public Class frmAdjust
             Controls.Add(New Label With {.Text = CType(Item, Fun06_JZ).ToString & ":", .Location = New Point(20, 24 + Item * 30), .Size = New Size(180, 22)})
             Controls.Add(Editors(Item))
         Next
+        BtnWrite.Top = 30 + Editors.Length * 30
     End Sub
 
     '两个传感器修正值有符号

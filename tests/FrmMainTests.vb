@@ -4,7 +4,7 @@ Imports System.Threading
 Public Class FrmMainTests
     <Fact>
     Sub ModuleAddressBoxKeepsOneTo254()
-        Dim box = Global.HGM501.My.MyProject.Forms.FrmMain.ModAddrToolStripComboBox
+        Dim box = Forms.FrmMain.ModAddrToolStripComboBox
         box.Text = "300"
         Assert.Equal(1, ModAddr)
         Assert.Equal(1, Val(box.Text))
@@ -19,9 +19,9 @@ Public Class FrmMainTests
     Sub SetLanguageTakesKnownCulturesOnly()
         Dim culture = Thread.CurrentThread.CurrentCulture, uiCulture = Thread.CurrentThread.CurrentUICulture
         Try
-            Assert.True(LanguageHelper.SetLanguage("zh-CN", Global.HGM501.My.MyProject.Forms.FrmMain))
+            Assert.True(LanguageHelper.SetLanguage("zh-CN", Forms.FrmMain))
             Assert.Equal("zh-CN", Thread.CurrentThread.CurrentUICulture.Name)
-            Assert.False(LanguageHelper.SetLanguage("no-such-culture", Global.HGM501.My.MyProject.Forms.FrmMain))
+            Assert.False(LanguageHelper.SetLanguage("no-such-culture", Forms.FrmMain))
         Finally
             Thread.CurrentThread.CurrentCulture = culture
             Thread.CurrentThread.CurrentUICulture = uiCulture

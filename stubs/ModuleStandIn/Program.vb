@@ -22,6 +22,7 @@ Module ModuleStandIn
         ' Mono's FileStream writes its read buffer back out before a write, so each way has its own.
         Using port As New FileStream(args(0), FileMode.Open, FileAccess.Read, FileShare.ReadWrite),
               output As New FileStream(args(0), FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            Console.WriteLine("module at address {0} on {1}", Registers(AddrRegister), args(0))
             Dim frame As New List(Of Byte)
             Do
                 frame.Add(port.ReadByte())
