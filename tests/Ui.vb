@@ -117,5 +117,7 @@ Public Class StandIn
         Link.Kill()
         Device.WaitForExit()
         Link.WaitForExit()
+        IO.File.Delete(Port)
+        IO.File.Delete(ModuleEnd)
     End Sub
 End Class
