@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Threading
-
 Public Class FrmMainTests
     <Fact>
     Sub ModuleAddressBoxKeepsOneTo254()

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
-
 ''' <summary>
 ''' Drives the program's windows from a test: pumps messages, closes each message box (keeping its
 ''' text) and hands every other modal window to Answer, which cancels it when unset.
