@@ -45,22 +45,24 @@ Public Class frmConfig
 
     Private Sub ShowConfig()
         For Item As Integer = 0 To UBound(Editors)
-            If TypeOf Editors(Item) Is NumericUpDown Then
+            Dim Box = TryCast(Editors(Item), ComboBox)
+            If Box Is Nothing Then
                 CType(Editors(Item), NumericUpDown).Value = IndataConfig(Item)
             ElseIf HoldsValue(Item) Then
-                CType(Editors(Item), ComboBox).SelectedItem = CStr(IndataConfig(Item))
+                Box.SelectedItem = CStr(IndataConfig(Item))
             Else
-                CType(Editors(Item), ComboBox).SelectedIndex = If(IndataConfig(Item) < CType(Editors(Item), ComboBox).Items.Count, IndataConfig(Item), -1)
+                Box.SelectedIndex = If(IndataConfig(Item) < Box.Items.Count, IndataConfig(Item), -1)
             End If
         Next
     End Sub
 
     Private Sub StoreConfig()
         For Item As Integer = 0 To UBound(Editors)
-            If TypeOf Editors(Item) Is NumericUpDown Then
+            Dim Box = TryCast(Editors(Item), ComboBox)
+            If Box Is Nothing Then
                 IndataConfig(Item) = CType(Editors(Item), NumericUpDown).Value
-            ElseIf CType(Editors(Item), ComboBox).SelectedIndex >= 0 Then
-                IndataConfig(Item) = If(HoldsValue(Item), CUShort(CType(Editors(Item), ComboBox).SelectedItem), CType(Editors(Item), ComboBox).SelectedIndex)
+            ElseIf Box.SelectedIndex >= 0 Then
+                IndataConfig(Item) = If(HoldsValue(Item), CUShort(Box.SelectedItem), Box.SelectedIndex)
             End If
         Next
     End Sub
