@@ -149,7 +149,7 @@ LCount:
                 Case Else
             End Select
             ' For function 6, the DataLeng argument carries the register value itself.
-            If Not ReadWriteData(Nothing, &H6, ReaddAddr, IndataConfig(WriteLeng), Nothing) Then
+            If Not ReadWriteData(ModAddr, &H6, ReaddAddr, IndataConfig(WriteLeng), Nothing) Then
                 Select Case MsgBox(Info(Initial_Value.info_Text.写入数据失败), MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation)
                     Case MsgBoxResult.Retry
                         ' Retry steps the index back so Next repeats the same entry; at index 0,
@@ -167,6 +167,7 @@ LCount:
                     WriteConfig = False
                     FrmMain.StateToolStripProgressBar.Visible = False
                     FrmMain.BtnCancel.Visible = False
+                    Exit For
                 End If
             End If
             ' Percent of entries written: with 13 entries, index 6 gives 6 * 100 / 12 = 50.
@@ -331,10 +332,12 @@ Com_Read_Com:
                 ' VLeng allows 3 attempts per chunk; a CRC mismatch resends the same request.
                 VLeng -= 1
             Loop While VLeng > 0
-            If DataLeng > 120 And Not FunNum = &H1 And Not FunNum = &H5 And Not FunNum = &H6 Then
-                CntLeng += 120
-                DataLeng -= 120
+            ' A chunk that failed all its attempts ends the read; the next chunk has 3 of its own.
+            If WriteData And DataLeng > MaxByteLeng And Not FunNum = &H1 And Not FunNum = &H5 And Not FunNum = &H6 Then
+                CntLeng += MaxByteLeng
+                DataLeng -= MaxByteLeng
                 ByteNum = Nothing
+                VLeng = 3
             Else
                 Exit Do
             End If

@@ -120,10 +120,10 @@ Module HGM501
                         FrmMain.StateToolStripProgressBar.Visible = True
                         FrmMain.BtnCancel.Visible = True
                         If WriteConfig() Then
+                            IndataConfig.CopyTo(ModConfig, Nothing)
                             MsgBox(Common.Info(Initial_Value.info_Text.模块配置写入完成), MsgBoxStyle.Information, Common.Info(Initial_Value.info_Text.提示))
                         End If
                     End If
-                    IndataConfig.CopyTo(ModConfig, Nothing)
                     CancelFlag = 1
                     ComCmd.WConfig = False
                 End If

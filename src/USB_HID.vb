@@ -144,8 +144,9 @@ Module USB_HID
                 HIDHandle = USB_HID_API.CreateFile(DevicePathName, USB_HID_API.GENERIC_READ Or USB_HID_API.GENERIC_WRITE, USB_HID_API.FILE_SHARE_READ Or USB_HID_API.FILE_SHARE_WRITE, Security, USB_HID_API.OPEN_EXISTING, 0, 0)
                 DeviceAttributes.Size = Len(DeviceAttributes)
                 Result = USB_HID_API.HidD_GetAttributes(HIDHandle, DeviceAttributes)
-                ' Handles of non-matching devices are closed before the next index is tried.
-                If (DeviceAttributes.VendorID = MyVendorID) And (DeviceAttributes.ProductID = MyProductID) Then
+                ' A device whose attributes cannot be read does not match. Handles of non-matching
+                ' devices are closed before the next index is tried.
+                If Result <> 0 And (DeviceAttributes.VendorID = MyVendorID) And (DeviceAttributes.ProductID = MyProductID) Then
                     MyDeviceDetected = True
                     DriveContion = True
                 Else
@@ -278,8 +279,9 @@ Module USB_HID
                 ' call returns.
                 Result = USB_HID_API.CancelIo(ReadHandle)
             Case Else
-                ' Any other wait result marks the device lost, so the next call searches for it
-                ' again.
+                ' Any other wait result marks the device lost and closes its handles, so the next
+                ' call searches for it again.
+                If MyDeviceDetected Then CloseUsb()
                 MyDeviceDetected = False
         End Select
 
@@ -321,6 +323,7 @@ Module USB_HID
             BytesWritten = 0
             Result = USB_HID_API.WriteFile(HIDHandle, OutputReportBuf(0), Capabilities.OutputReportByteLength, BytesWritten, 0)
             If Result = 1 Then Return &HFF
+            CloseUsb()
             MyDeviceDetected = False
         End If
     End Function

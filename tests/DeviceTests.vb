@@ -72,6 +72,18 @@ Public Class ConfigTests
         HGM501_Main()
         Assert.False(Module1.Written("write 0x1001 = 44"))
 
+        ' 取消 pressed as the write starts: the write stops and ModConfig keeps what the module holds.
+        Dim Cancel = Forms.FrmMain.BtnCancel
+        Dim PressCancel As EventHandler = Sub() If Cancel.Visible Then Cancel.PerformClick()
+        AddHandler Cancel.VisibleChanged, PressCancel
+        OperatePower = 1
+        ComCmd.WConfig = True
+        WorkNum = 3
+        HGM501_Main()
+        RemoveHandler Cancel.VisibleChanged, PressCancel
+        Assert.False(Module1.Written("write 0x1001 = 44"))
+        Assert.Equal(33US, ModConfig(1))
+
         ModAddr = 9
         ComCmd.RConfig = True
         WorkNum = 2

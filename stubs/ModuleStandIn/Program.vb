@@ -72,6 +72,8 @@ Module ModuleStandIn
             Case Else
                 Return Nothing
         End Select
+        ' Address 0 is a broadcast: carried out, never answered.
+        If request(0) = 0 Then Return Nothing
         Dim check = Crc(reply, reply.Count)
         reply.Add(check And 255)
         reply.Add(check >> 8)
