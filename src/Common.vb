@@ -311,7 +311,7 @@ Com_Read_Com:
                     Application.DoEvents()
                 Next
                 If ReadLeng > 1 Then
-                    ReDim Preserve InData(ReadLeng / 2 - 1 \ 1 + CntLeng)
+                    ReDim Preserve InData(ReadLeng / 2 - 1 + CntLeng)
                     If Data1(ByteNum - 2) = CRCL And Data1(ByteNum - 1) = CRCH Then
                         For J = 0 To ReadLeng - 1 Step 2
                             ' Registers arrive high byte first: &H01, &H2C gives 300. CntLeng

@@ -4,7 +4,7 @@ Module HGM501
         ReDim IndataConfig(12)
         ReDim ModConfig(12)
         ' BitData has one element, which the single coil byte read in step 2 fills.
-        ReDim BitData(1 + IIf(False, 1, 0) - 1)
+        ReDim BitData(0)
         ReDim RealTimeData(20)
         Initial_Value.IndataConfig_Init()
         ' CopyTo throws if InitConfig holds more than 13 values.
