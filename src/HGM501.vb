@@ -80,7 +80,7 @@ Module HGM501
                 If ComCmd.RConfig Then
                     ' Nine registers from &H1000 fill indexes 0 to 8; four from &H1012 fill 9 to
                     ' 12.
-                    If Not ReadWriteData(ModAddr, &H3, &H1000, &H9) Then
+                    If Not ReadWriteData(ModAddr, &H3, PYAddr_PZ, &H9) Then
                         MsgBox(Common.Info(Initial_Value.info_Text.读取数据失败), MsgBoxStyle.Information, Common.Info(Initial_Value.info_Text.提示))
                         ' 0 makes the next call step 1, which clears RConfig and drops the
                         ' request.
@@ -129,7 +129,7 @@ Module HGM501
                 End If
             Case &H5
                 If ComCmd.ReadJZData Then
-                    If Not ReadWriteData(ModAddr, &H3, &H1009, &HB) Then WorkNum = Nothing : Exit Sub
+                    If Not ReadWriteData(ModAddr, &H3, PYAddr_JZ_Read, Fun06_JZ.总数) Then WorkNum = Nothing : Exit Sub
                     ReDim JZCSData(10)
                     For cnt = 0 To 10
                         JZCSData(cnt) = InData(cnt)
