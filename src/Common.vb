@@ -42,8 +42,6 @@ Module Common
     End Sub
     Public Function SaveFile(ByVal FileName As String) As Boolean
         Dim IPCH As Integer
-        Dim ModConfigTmp As String
-        Dim Cnt As Integer = 0
         SaveFile = False
         ' A name shorter than 5 characters cannot hold a base name plus ".hgm", so False is
         ' returned.
@@ -62,8 +60,7 @@ Module Common
             ' order, written with Write as quoted fields.
             Write(IPCH, ModName)
             For Each IPCnt As UShort In IndataConfig
-                ModConfigTmp = CStr(IPCnt)
-                Write(IPCH, ModConfigTmp)
+                Write(IPCH, CStr(IPCnt))
             Next
             FileClose(IPCH)
             SaveFile = True
